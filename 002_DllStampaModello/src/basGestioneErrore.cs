@@ -25,7 +25,7 @@ namespace DllStampaModello
                 else
                 {
 
-                    MondoAbacoGestioneErrore.clsMondoAbacoGestioneErrore ObjGestioneErroreVAR = new MondoAbacoGestioneErrore.clsMondoAbacoGestioneErrore();
+                    ZallaFenGestioneErrore.clsZallaFenGestioneErrore ObjGestioneErroreVAR = new ZallaFenGestioneErrore.clsZallaFenGestioneErrore();
                     // Release comes from the registry setting, with "1.0.0" when absent. The
                     // comparison is binary and case-sensitive, so any answer other than exactly
                     // "N", including an empty string, yields "Y".
