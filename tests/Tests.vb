@@ -1,5 +1,6 @@
 Imports System.Windows.Forms
 Imports Xunit
+Imports RegistrazioneDI2022.WebServiceServizioAttivazioni
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
@@ -58,6 +59,17 @@ Public Class Tests
       Assert.Contains("Programma: DI2022 DllStampaModello", Finestra)
       Premi("No")
       Assert.Equal("N", DllStampaModello.basGestioneErrore.GestioneERRORE(5, "Chiamata non valida", "Stampa"))
+   End Sub
+
+   <Fact>
+   Public Sub VerificaLicenzaConsegnaIlRisultatoOLErrore()
+      Dim Letto As String = Nothing
+      Dim Gestore As New VerificaLicenzaCompletedEventHandler(Sub(s, e) Letto = e.Result)
+      Gestore(Nothing, New VerificaLicenzaCompletedEventArgs({"Attiva"}, Nothing, False, Nothing))
+      Assert.Equal("Attiva", Letto)
+      Dim Errore As New Exception("Servizio non raggiungibile")
+      Dim Lanciata = Assert.ThrowsAny(Of Exception)(Sub() Gestore(Nothing, New VerificaLicenzaCompletedEventArgs(Nothing, Errore, False, Nothing)))
+      Assert.Same(Errore, Lanciata.InnerException)
    End Sub
 
 End Class
