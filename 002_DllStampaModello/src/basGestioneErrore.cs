@@ -1,7 +1,6 @@
 using System;
 using Microsoft.VisualBasic;
 using System.Windows.Forms;
-using Microsoft.VisualBasic.CompilerServices;
 
 namespace DllStampaModello
 {
@@ -29,7 +28,7 @@ namespace DllStampaModello
                     // Release comes from the registry setting, with "1.0.0" when absent. The
                     // comparison is binary and case-sensitive, so any answer other than exactly
                     // "N", including an empty string, yields "Y".
-                    if (Operators.CompareString(ObjGestioneErroreVAR.GestioneErroreRest_Y_N("Programma: DI2022 DllStampaModello" + "\r" + "Rel.: " + Interaction.GetSetting("DI2022", "Costanti", "Rel", "1.0.0") + "\r" + "GestioneErrore: " + Dadove + "\r" + "Errore: " + System.Convert.ToString(Numero) + ", " + Descrizione + ""), "N", false) != 0)
+                    if (ObjGestioneErroreVAR.GestioneErroreRest_Y_N("Programma: DI2022 DllStampaModello" + "\r" + "Rel.: " + Interaction.GetSetting("DI2022", "Costanti", "Rel", "1.0.0") + "\r" + "GestioneErrore: " + Dadove + "\r" + "Errore: " + Numero + ", " + Descrizione) != "N")
                     {
                         GestioneERRORE = "Y";
                     }
@@ -41,12 +40,10 @@ namespace DllStampaModello
                 }
 
             }
-            catch (Exception excep)
+            catch (Exception)
             {
                 // An exception here is only shown to the user, never rethrown.
-                ProjectData.SetProjectError(excep);
                 _ = Interaction.MsgBox("Errore imprevisto.", MsgBoxStyle.Critical, "Controllo:");
-                ProjectData.ClearProjectError();
             }
             return GestioneERRORE;
         }
