@@ -6,7 +6,6 @@ Module basGestioneErrore
    Public Function GestioneERRORE(ByVal Numero As Integer, ByVal Descrizione As String, ByVal Dadove As String,
                                  Optional ByVal SenzaMessaggio As Boolean = False) As String
       Dim risposta As String = "N"
-      Dim InizioLocal_D As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\ZallaFen\DI2022\"
       Try
 
          ' This error code bypasses the reporting component and returns "N".

@@ -10,7 +10,6 @@ namespace DllStampaModello
         {
             // Starts as "N" so any failure path, including the catch, returns "N".
             string GestioneERRORE = "N";
-            string xPath = System.Environment.GetFolderPath(System.Environment.SpecialFolder.CommonApplicationData) + "\\MondoAbaco\\DI2022\\";
             try
             {
 
