@@ -25,7 +25,6 @@ Module basGestioneErrore
             ' End terminates the process, so callers never receive this "N"; any other answer
             ' becomes "Y".
             If risposta = "N" Then
-               risposta = "N"
                End
             Else
                risposta = "Y"
@@ -40,7 +39,6 @@ Module basGestioneErrore
       End Try
 
       GestioneERRORE = risposta
-      Exit Function
    End Function
 
 
