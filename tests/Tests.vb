@@ -56,7 +56,7 @@ Public Class Tests
    Public Sub DllSegnalaErroreERispondeComeLUtente()
       Premi("Yes")
       Assert.Equal("Y", DllStampaModello.basGestioneErrore.GestioneERRORE(5, "Chiamata non valida", "Stampa"))
-      Assert.Contains("Programma: DI2022 DllStampaModello", Finestra)
+      Assert.Contains("Programma: DI2022 DllStampaModello" & vbCr & "Rel.: 1.0.0" & vbCr & "GestioneErrore: Stampa" & vbCr & "Errore: 5, Chiamata non valida", Finestra)
       Premi("No")
       Assert.Equal("N", DllStampaModello.basGestioneErrore.GestioneERRORE(5, "Chiamata non valida", "Stampa"))
    End Sub
